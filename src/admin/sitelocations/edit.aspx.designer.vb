@@ -1,4 +1,4 @@
-Partial Class admin_sitelocations_edit
+Partial Public Class admin_sitelocations_edit
 
     '''<summary>
     '''litHead control.

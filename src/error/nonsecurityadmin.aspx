@@ -1,0 +1,2 @@
+<%@ Page %>
+This page needs a security-admin role that you do not hold.

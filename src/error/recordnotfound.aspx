@@ -1,0 +1,2 @@
+<%@ Page %>
+The record was not found.
