@@ -20,13 +20,13 @@ Partial Class admin_sitelocations_edit
 
         Dim strIPRanges As String = ""
         Dim IpList As String()
-        Dim Ip As Object
+        Dim Ip As String
 
-        Dim objSites As New DataTable
+        Dim objSites As DataTable
         objSites = Passwordstate.SiteLocation.QuerySiteLocations(New String() {Request.QueryString("SiteID")})
 
         If objSites.Rows.Count = 0 Then
-            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & MethodBase.GetCurrentMethod.Name.ToString
+            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & MethodBase.GetCurrentMethod.Name
             ' The session value records which page and method found no row.
             Response.Redirect("/error/recordnotfound.aspx", False)
         Else
