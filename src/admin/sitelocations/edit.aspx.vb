@@ -118,14 +118,8 @@ Partial Class admin_sitelocations_edit
 
     Protected Sub GenerateNewKeyButton_Click(sender As Object, e As EventArgs) Handles GenerateNewKeyButton.Click
 
-        Dim NewKey As Object
-        Dim NewKeyString As String
-
         ' The new key only fills the textbox; nothing is stored until Save is clicked.
-        NewKey = Crypto.GenerateKey(31)
-        NewKeyString = Crypto.ToHexString(NewKey)
-
-        InTransitKey.Text = NewKeyString
+        InTransitKey.Text = Crypto.ToHexString(Crypto.GenerateKey(31))
 
     End Sub
 
